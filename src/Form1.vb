@@ -1,0 +1,49 @@
+Imports System.Management
+Imports System.Drawing.Image
+
+Public Class Form1
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ListView1.ContextMenuStrip = Me.ContextMenuStrip1
+        Dim event_q As ObjectQuery
+        Dim event_s As System.Management.ManagementScope
+        Dim searcher As ManagementObjectSearcher
+        Dim event_class As ManagementObject
+
+        ' Clear drops columns as well as items, so the four headers added below never stack up if
+        ' this runs again.
+        ListView1.Clear()
+
+        event_q = New ObjectQuery("select * from Win32_Share")
+        event_s = New ManagementScope
+        event_s = New ManagementScope("root\cimv2")
+        ' Connecting here makes a failure to reach root\cimv2 surface before any column or row is
+        ' added.
+        event_s.Connect()
+
+        ListView1.View = Windows.Forms.View.Details
+        ListView1.Columns.Add("Freigabe", 150, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Pfad", 250, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Beschreibung", 100, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Status", 50, HorizontalAlignment.Left)
+
+        searcher = New ManagementObjectSearcher(event_s, event_q)
+        For Each event_class In searcher.Get()
+            ' Subitem order must match column order: Path, Beschreibung, Status.
+            With ListView1.Items.Add(event_class("Name"))
+                .subitems.add(event_class("Path"))
+                .subitems.add(event_class("description"))
+                .subitems.add(event_class("Status"))
+            End With
+        Next
+        ListView1.Sort()
+
+        If ListView1.Items.Count = 0 Then
+            MsgBox("Es sind keine Freigaben vorhanden", MsgBoxStyle.Information, "Information")
+            ' Shutdown follows the main form, so this ends the program.
+            Me.Close()
+        End If
+
+    End Sub
+
+End Class
