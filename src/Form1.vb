@@ -34,6 +34,7 @@ Public Class Form1
                 .subitems.add(event_class("Path"))
                 .subitems.add(event_class("description"))
                 .subitems.add(event_class("Status"))
+                .Tag = event_class
             End With
         Next
         ListView1.Sort()
@@ -44,6 +45,22 @@ Public Class Form1
             Me.Close()
         End If
 
+    End Sub
+
+    Private Sub EntfernenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntfernenToolStripMenuItem.Click
+        Entfernen(ListView1.SelectedItems)
+    End Sub
+
+    Private Sub EntfernenAlleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntfernenAlleToolStripMenuItem.Click
+        Entfernen(ListView1.Items)
+    End Sub
+
+    ' Deletes each share through WMI, then lists what is left.
+    Private Sub Entfernen(ByVal items As IEnumerable)
+        For Each item As ListViewItem In items
+            CType(item.Tag, ManagementObject).InvokeMethod("Delete", Nothing)
+        Next
+        Form1_Load(Me, EventArgs.Empty)
     End Sub
 
 End Class
