@@ -1,5 +1,3 @@
-Imports System.Linq
-
 ' Form1 as the program shows it, on a temporary share configuration that the WMI stand-in reads.
 Public Class Form1Tests
     Implements IDisposable
