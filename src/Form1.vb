@@ -9,7 +9,12 @@ Public Class Form1
         Dim event_s As System.Management.ManagementScope
         Dim searcher As ManagementObjectSearcher
         Dim event_class As ManagementObject
+        Dim shares As ManagementObjectCollection
 
+        ' The shares of the last load are released before the list lets go of them.
+        For Each item As ListViewItem In ListView1.Items
+            CType(item.Tag, ManagementObject).Dispose()
+        Next
         ' Clear drops columns as well as items, so the four headers added below never stack up if
         ' this runs again.
         ListView1.Clear()
@@ -28,7 +33,8 @@ Public Class Form1
         ListView1.Columns.Add("Status", 50, HorizontalAlignment.Left)
 
         searcher = New ManagementObjectSearcher(event_s, event_q)
-        For Each event_class In searcher.Get()
+        shares = searcher.Get()
+        For Each event_class In shares
             ' Subitem order must match column order: Path, Beschreibung, Status.
             With ListView1.Items.Add(event_class("Name"))
                 .subitems.add(event_class("Path"))
@@ -37,6 +43,8 @@ Public Class Form1
                 .Tag = event_class
             End With
         Next
+        shares.Dispose()
+        searcher.Dispose()
         ListView1.Sort()
 
         If ListView1.Items.Count = 0 Then

@@ -32,6 +32,7 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObjectSearcher
+        Inherits ComponentModel.Component
         Private ReadOnly scope As ManagementScope
         Private ReadOnly query As ObjectQuery
 
@@ -40,12 +41,12 @@ Namespace System.Management
             Me.query = query
         End Sub
 
-        Public Function [Get]() As List(Of ManagementObject)
+        Public Function [Get]() As ManagementObjectCollection
             scope.Connect()
             If Not Regex.IsMatch(query.QueryString, "^\s*select\s+\*\s+from\s+Win32_Share\s*$", RegexOptions.IgnoreCase) Then
                 Throw New InvalidOperationException("Ungültige Klasse: " & query.QueryString)
             End If
-            Dim shares As New List(Of ManagementObject)
+            Dim shares As New ManagementObjectCollection
             Dim share As ManagementObject = Nothing
             For Each line In SmbConf.Lines()
                 Dim section = SmbConf.SectionName(line)
@@ -64,7 +65,17 @@ Namespace System.Management
         End Function
     End Class
 
+    ' The file holds no handles, so Dispose has nothing to release.
+    Public Class ManagementObjectCollection
+        Inherits List(Of ManagementObject)
+        Implements IDisposable
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+    End Class
+
     Public Class ManagementObject
+        Inherits ComponentModel.Component
         Private ReadOnly properties As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         Friend Sub New(ByVal name As String)
