@@ -5,10 +5,10 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ListView1.ContextMenuStrip = Me.ContextMenuStrip1
-        Dim event_q As ObjectQuery
-        Dim event_s As System.Management.ManagementScope
+        Dim query As ObjectQuery
+        Dim scope As System.Management.ManagementScope
         Dim searcher As ManagementObjectSearcher
-        Dim event_class As ManagementObject
+        Dim share As ManagementObject
         Dim shares As ManagementObjectCollection
 
         ' The shares of the last load are released before the list lets go of them.
@@ -19,12 +19,12 @@ Public Class Form1
         ' this runs again.
         ListView1.Clear()
 
-        event_q = New ObjectQuery("select * from Win32_Share")
-        event_s = New ManagementScope
-        event_s = New ManagementScope("root\cimv2")
+        query = New ObjectQuery("select * from Win32_Share")
+        scope = New ManagementScope
+        scope = New ManagementScope("root\cimv2")
         ' Connecting here makes a failure to reach root\cimv2 surface before any column or row is
         ' added.
-        event_s.Connect()
+        scope.Connect()
 
         ListView1.View = Windows.Forms.View.Details
         ListView1.Columns.Add("Freigabe", 150, HorizontalAlignment.Left)
@@ -32,15 +32,15 @@ Public Class Form1
         ListView1.Columns.Add("Beschreibung", 100, HorizontalAlignment.Left)
         ListView1.Columns.Add("Status", 50, HorizontalAlignment.Left)
 
-        searcher = New ManagementObjectSearcher(event_s, event_q)
+        searcher = New ManagementObjectSearcher(scope, query)
         shares = searcher.Get()
-        For Each event_class In shares
-            ' Subitem order must match column order: Path, Beschreibung, Status.
-            With ListView1.Items.Add(event_class("Name"))
-                .subitems.add(event_class("Path"))
-                .subitems.add(event_class("description"))
-                .subitems.add(event_class("Status"))
-                .Tag = event_class
+        For Each share In shares
+            ' Subitem order must match column order: Pfad, Beschreibung, Status.
+            With ListView1.Items.Add(share("Name"))
+                .subitems.add(share("Path"))
+                .subitems.add(share("description"))
+                .subitems.add(share("Status"))
+                .Tag = share
             End With
         Next
         shares.Dispose()
