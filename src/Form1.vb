@@ -6,7 +6,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ListView1.ContextMenuStrip = Me.ContextMenuStrip1
         Dim query As ObjectQuery
-        Dim scope As System.Management.ManagementScope
+        Dim scope As ManagementScope
         Dim searcher As ManagementObjectSearcher
         Dim share As ManagementObject
         Dim shares As ManagementObjectCollection
@@ -20,7 +20,6 @@ Public Class Form1
         ListView1.Clear()
 
         query = New ObjectQuery("select * from Win32_Share")
-        scope = New ManagementScope
         scope = New ManagementScope("root\cimv2")
         ' Connecting here makes a failure to reach root\cimv2 surface before any column or row is
         ' added.

@@ -16,10 +16,6 @@ Namespace System.Management
     Public Class ManagementScope
         Private ReadOnly path As String
 
-        Public Sub New()
-            Me.New("root\cimv2")
-        End Sub
-
         Public Sub New(ByVal path As String)
             Me.path = path
         End Sub
