@@ -1,5 +1,4 @@
 Imports System.Management
-Imports System.Drawing.Image
 
 Public Class Form1
 
